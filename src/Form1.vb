@@ -103,6 +103,10 @@ Public Class Form1
         Me.Close()
     End Sub
 
+    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        P100x.P100X_DriverClose()
+    End Sub
+
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim fADValueH As Single
         Dim fADValueF As Single
@@ -158,14 +162,16 @@ Public Class Form1
             ptData1.Y = 100 - (fBuffer(0) - Val(lblYdown.Text)) * 100 / (Val(lblYup.Text) - Val(lblYdown.Text))
 
             For i = 1 To 99
-                ' For i = 99 this gives 400, the right edge of the box.
-                ptData2.X = (i + 1) * 4
+                ' For i = 99 this gives 396, the last point inside the 400-wide box.
+                ptData2.X = i * 4
                 ptData2.Y = 100 - (fBuffer(i) - Val(lblYdown.Text)) * 100 / (Val(lblYup.Text) - Val(lblYdown.Text))
 
                 grPlot.DrawLine(plPen, ptData1.X, ptData1.Y, ptData2.X, ptData2.Y)
                 ptData1 = ptData2
                 Application.DoEvents()
             Next i
+            plPen.Dispose()
+            grPlot.Dispose()
 
             bProcess = False
         End If

@@ -455,6 +455,7 @@ namespace PCI1002_AD
             this.Name = "Form1";
             this.Text = "ADPolling for Channel Scan(Low Speed)";
             this.Load += new System.EventHandler(this.Form1_Load);
+            this.FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.Form1_FormClosed);
             this.GroupBox1.ResumeLayout(false);
             this.GroupBox1.PerformLayout();
             this.GroupBox2.ResumeLayout(false);

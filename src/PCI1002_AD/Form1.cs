@@ -68,8 +68,14 @@ namespace PCI1002_AD
             wConfig[1] = wCfgCode;
             P100x.SetChannelScan(out wChannel[0], out wConfig[0], wTotalChannels);
             // The entered rate in kHz becomes a divider of 4000; for example, 20 gives 200 and 10
-            // gives 400.
-            UInt16 sampleRate = (UInt16)(4000d / Convert.ToSingle(tbxSRate.Text));
+            // gives 400. While the box holds no number, as when it is being retyped, the tick is skipped.
+            float fRate;
+            if (!float.TryParse(tbxSRate.Text, out fRate))
+            {
+                bProcess = false;
+                return;
+            }
+            UInt16 sampleRate = (UInt16)(4000d / fRate);
             dwCount = Convert.ToUInt16(fDataNo);
             Application.DoEvents();
             if (P100x.AdMultiPacerF(out fBuffer[0], dwCount, sampleRate) != 0)
@@ -115,6 +121,9 @@ namespace PCI1002_AD
                 tbxADF.Text = fBuffer[i].ToString();
                 tbxADF2.Text = fBuffer[i+ fDataNo].ToString();
             }  
+            Pend.Dispose();
+            Penb.Dispose();
+            Gp.Dispose();
             Application.DoEvents();
             bProcess = false;
         }
@@ -212,5 +221,10 @@ namespace PCI1002_AD
             P100x.DriverClose();
             Close();
         }        
+        private void Form1_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            P100x.ChScanDisable();
+            P100x.DriverClose();
+        }
     }
 }

@@ -126,10 +126,10 @@ Public Class Form1Tests
         Using g = Graphics.FromImage(shot)
             g.CopyFromScreen(box.PointToScreen(Point.Empty), Point.Empty, shot.Size)
         End Using
-        ' 2.5 V on ±5 V sits 25 pixels below the top.
+        ' 2.5 V on ±5 V sits 25 pixels below the top, and the last of 100 samples 4 pixels apart at X 396.
         For x = 0 To 399
             For y = 0 To shot.Height - 1
-                Assert.Equal(If(y = 25, Color.Red, Color.Gold).ToArgb(), shot.GetPixel(x, y).ToArgb())
+                Assert.Equal(If(y = 25 And x <= 396, Color.Red, Color.Gold).ToArgb(), shot.GetPixel(x, y).ToArgb())
             Next
         Next
         CType(Ctl("cbxChannel"), ComboBox).SelectedIndex = 1

@@ -125,10 +125,15 @@ namespace PCI1002_AD.Tests
         public void SamplingRateSetsThePacer()
         {
             Start("0\n-1 4 1000\n");
-            Get<TextBox>("tbxSRate").Text = "10";
+            var rate = Get<TextBox>("tbxSRate");
             Run();
+            // The scan goes on while the rate is retyped.
+            rate.Text = "";
+            var watch = Stopwatch.StartNew();
+            Until(() => watch.ElapsedMilliseconds > 300);
+            rate.Text = "10";
             // The last of 100 samples at 10 kHz is taken 9.9 ms after the first.
-            Assert.Equal(-1 + 4 * Math.Sin(2 * Math.PI * 9.9), float.Parse(Get<TextBox>("tbxADF2").Text), 2);
+            Assert.True(Until(() => Math.Abs(-1 + 4 * Math.Sin(2 * Math.PI * 9.9) - float.Parse(Get<TextBox>("tbxADF2").Text)) < 0.01));
         }
 
         [Fact]
