@@ -161,7 +161,7 @@ Public Class Form1
             ' cbxInput_SelectedIndexChanged.
             ptData1.Y = 100 - (fBuffer(0) - Val(lblYdown.Text)) * 100 / (Val(lblYup.Text) - Val(lblYdown.Text))
 
-            For i = 1 To 99
+            For i = 1 To fDataNo - 1
                 ' For i = 99 this gives 396, the last point inside the 400-wide box.
                 ptData2.X = i * 4
                 ptData2.Y = 100 - (fBuffer(i) - Val(lblYdown.Text)) * 100 / (Val(lblYup.Text) - Val(lblYdown.Text))

@@ -12,8 +12,8 @@ namespace PCI1002_AD
         PictureBox pbGB = new PictureBox();
         float[] fBuffer = new float[fDataNo * wTotalChannels];
         private UInt16 wInitialCode, wCfgCode, wADChNo;
-        private UInt16[] wChannel = new UInt16[2];
-        private UInt16[] wConfig = new UInt16[2];
+        private UInt16[] wChannel = new UInt16[wTotalChannels];
+        private UInt16[] wConfig = new UInt16[wTotalChannels];
         private UInt16 dwCount;
         private Boolean bProcess;
         private UInt16 wTotalBoards;
