@@ -108,7 +108,6 @@ Public Class Form1
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim fADValueH As Single
         Dim fADValueF As Single
         Dim i As Integer
 
@@ -119,7 +118,7 @@ Public Class Form1
         ' DoEvents inside this handler lets further ticks run, so this flag makes those ticks skip
         ' instead of reentering the read and the plot.
         If (bProcess = False) Then
-            bProcess = 1
+            bProcess = True
 
             wADChNo = cbxChannel.SelectedIndex
             wRetVal = P100x.P100X_SetChConfig(wADChNo, wCfgCode)
@@ -127,7 +126,7 @@ Public Class Form1
             wRetVal = P100x.P100X_AdPollingH(wADH)
             tbxADH.Text = Hex(wADH)
 
-            fADValueH = P100x.P100X_AdPollingF(fADValueF)
+            wRetVal = P100x.P100X_AdPollingF(fADValueF)
             tbxADF.Text = Format(fADValueF, "###,###.000")
 
 

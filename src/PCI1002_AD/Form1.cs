@@ -196,7 +196,7 @@ namespace PCI1002_AD
             }
             // The board is activated only when starting, not when stopping.
             if (btnActive.Text == "Active")
-                if (P100x.ActiveBoard((UInt16)Convert.ToInt16(nudActive.Value)) !=0)
+                if (P100x.ActiveBoard(Convert.ToUInt16(nudActive.Value)) !=0)
                 {
                     MessageBox.Show("Can not Active Board");
                     return;
